@@ -207,6 +207,9 @@ namespace CSDesignerBox {
 			this.tsb_Layer.Text = "Base Layer";
 			this.tsb_Layer.ToolTipText = "Base Layer (Please DragDrop ...)";
 			this.tsb_Layer.Click += new System.EventHandler(this.tsb_Layer_Click);
+			this.tsb_Layer.MouseDown += new System.Windows.Forms.MouseEventHandler(this.tsb_Layer_MouseDown);
+			this.tsb_Layer.MouseMove += new System.Windows.Forms.MouseEventHandler(this.tsb_Layer_MouseMove);
+			this.tsb_Layer.MouseUp += new System.Windows.Forms.MouseEventHandler(this.tsb_Layer_MouseUp);
 			// 
 			// miPrint
 			// 

@@ -153,6 +153,23 @@ namespace CSDesignerBox {
 
 			this.m_Manager.Layers.Add(layer);
 		}
+		private void tsb_Layer_MouseDown(Object sender, MouseEventArgs e) {
+			this.m_EnabledDragDrop = (e.Button == MouseButtons.Left);
+		}
+		private void tsb_Layer_MouseMove(Object sender, MouseEventArgs e) {
+			// A press that moves on Base Layer drags a new layer, which DBox adds where it is dropped.
+			if (!this.m_EnabledDragDrop) {
+				return;
+			}
+			this.m_EnabledDragDrop = false;
+			DesignerBoxLayer layer = new DesignerBoxLayer();
+			layer.BackColor = Color.Blue;
+			layer.Text      = "Hello";
+			this.ToolBox.DoDragDrop(layer, DragDropEffects.Copy);
+		}
+		private void tsb_Layer_MouseUp(Object sender, MouseEventArgs e) {
+			this.m_EnabledDragDrop = false;
+		}
 		private void tsbBringToFront_Click(Object sender, EventArgs e) {
 			foreach (DesignerBoxLayer layer in this.m_Manager.SelectedLayers) {
 				layer.BringToFront();
@@ -182,6 +199,7 @@ namespace CSDesignerBox {
 		#region Field
 		private DesignerBoxManager m_Manager = new DesignerBoxManager();
 		private String m_Filename;
+		private bool m_EnabledDragDrop;
 		#endregion
 
 		#region Method (support) (private)

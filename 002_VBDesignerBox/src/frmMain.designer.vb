@@ -153,7 +153,6 @@ Partial Class frmMain
         Me.f_Zoom_2.Size = New System.Drawing.Size(151, 20)
         Me.f_Zoom_2.TabIndex = 5
         Me.f_Zoom_2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
-        Me.f_Zoom_2.Value = New Decimal(New Integer() {100, 0, 0, 0})
         '
         'f_Zoom_1
         '
@@ -169,6 +168,7 @@ Partial Class frmMain
         Me.f_Zoom_1.TickFrequency = 10
         Me.f_Zoom_1.TickStyle = System.Windows.Forms.TickStyle.TopLeft
         Me.f_Zoom_1.Value = 100
+        Me.f_Zoom_2.Value = New Decimal(New Integer() {100, 0, 0, 0})
         '
         'MenuBar
         '

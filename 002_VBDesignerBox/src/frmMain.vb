@@ -202,6 +202,26 @@ Public Class frmMain
         Me.m_Manager.Layers.Add(newLayer)
     End Sub
 
+    Private Sub tsb_Layer_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles tsb_Layer.MouseDown
+        m_EnabledDragDrop = (e.Button = MouseButtons.Left)
+    End Sub
+
+    Private Sub tsb_Layer_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles tsb_Layer.MouseMove
+        ' A press that moves on Base Layer drags a new layer, which DBox adds where it is dropped.
+        If Not m_EnabledDragDrop Then
+            Return
+        End If
+        m_EnabledDragDrop = False
+        Dim newLayer As New DesignerBoxLayer()
+        newLayer.BackColor = Color.Blue
+        newLayer.Text = "Hello"
+        Me.ToolBox.DoDragDrop(newLayer, DragDropEffects.Copy)
+    End Sub
+
+    Private Sub tsb_Layer_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles tsb_Layer.MouseUp
+        m_EnabledDragDrop = False
+    End Sub
+
     Private Sub tsbBringToFront_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles tsbBringToFront.Click
         For Each Layer As DesignerBoxLayer In Me.m_Manager.SelectedLayers
             Layer.BringToFront()
