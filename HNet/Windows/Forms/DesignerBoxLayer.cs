@@ -6,11 +6,11 @@ namespace HNet.Windows.Forms {
 	/// A coloured box with a text, placed on its manager's page; each change is redrawn.
 	/// </summary>
 	public class DesignerBoxLayer : IDisposable {
-		#region Static Field
+		#region Constant
 		/// <summary>
-		/// Sized in page pixels, so that it scales with the zoom, the export and the print page.
+		/// The text height in page pixels, so that it scales with the zoom, the export and the print page.
 		/// </summary>
-		private static readonly Font TEXT_FONT = new Font(FontFamily.GenericSansSerif, 12f, GraphicsUnit.Pixel);
+		private const Single TEXT_SIZE = 12f;
 		#endregion
 
 		#region Field
@@ -82,13 +82,20 @@ namespace HNet.Windows.Forms {
 		}
 		internal void Draw(Graphics g, bool selected) {
 			Rectangle bounds = this.Bounds;
+			// The text goes in as a path, which every surface transforms alike; Mono's print
+			// surface would place text drawn with DrawString apart from the layer.
 			using (Brush back = new SolidBrush(this.BackColor))
 			using (Brush fore = new SolidBrush(this.IsDark ? Color.White : Color.Black))
-			using (StringFormat format = new StringFormat()) {
+			using (StringFormat format = new StringFormat())
+			using (GraphicsPath text = new GraphicsPath()) {
 				format.Alignment = StringAlignment.Center;
 				format.LineAlignment = StringAlignment.Center;
+				text.AddString(this.Text, FontFamily.GenericSansSerif, (int)FontStyle.Regular, TEXT_SIZE, bounds, format);
 				g.FillRectangle(back, bounds);
-				g.DrawString(this.Text, TEXT_FONT, fore, bounds, format);
+				SmoothingMode smoothing = g.SmoothingMode;
+				g.SmoothingMode = SmoothingMode.AntiAlias;
+				g.FillPath(fore, text);
+				g.SmoothingMode = smoothing;
 			}
 			if (selected) {
 				using (Pen pen = new Pen(Color.Red, 2f)) {
