@@ -112,7 +112,7 @@ namespace CSDesignerBox {
 			if (layers == null) {
 				return;
 			}
-			foreach (DesignerBoxLayer layer in this.m_Manager.SelectedLayers) {
+			foreach (DesignerBoxLayer layer in layers) {
 				layer.Dispose();
 			}
 			this.m_Manager.Invalidate(false);
