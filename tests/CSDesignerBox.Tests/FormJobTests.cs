@@ -33,6 +33,9 @@ namespace CSDesignerBox.Tests {
 			Type type = target as Type ?? target.GetType();
 			return type.GetField(name, ANY).GetValue(target is Type ? null : target);
 		}
+		private static void Set(Object target, String name, Object value) {
+			target.GetType().GetField(name, ANY).SetValue(target, value);
+		}
 		internal static Object Call(Object target, String name, params Object[] args) {
 			Type type = target.GetType();
 			while (type.GetMethod(name, ANY) == null) {
@@ -190,7 +193,7 @@ namespace CSDesignerBox.Tests {
 		[Fact]
 		public void New_GivesAnEmptyWhiteCanvasAndForgetsTheName() {
 			this.Click("tsb_Layer_Click");
-			this.m_Form.GetType().GetField("m_Filename", ANY).SetValue(this.m_Form, "old.hds");
+			Set(this.m_Form, "m_Filename", "old.hds");
 
 			this.Click("miNew_Click");
 
@@ -205,10 +208,10 @@ namespace CSDesignerBox.Tests {
 			String path = Path.GetTempFileName();
 			try {
 				this.Click("tsb_Layer_Click");
-				this.m_Form.GetType().GetField("m_Filename", ANY).SetValue(this.m_Form, path);
+				Set(this.m_Form, "m_Filename", path);
 				this.Click("miSave_Click");
 				this.Click("miNew_Click");
-				this.m_Form.GetType().GetField("m_Filename", ANY).SetValue(this.m_Form, path);
+				Set(this.m_Form, "m_Filename", path);
 
 				Call(this.m_Form, "FileOpen");
 
