@@ -178,14 +178,14 @@ Public Class frmMain
         ' Each zoom handler sets the other control, which raises that control's ValueChanged; this
         ' inequality check ends the echo. Example: slider to 150 sets the box to 150, whose
         ' handler sees equal values and stops, so Zoom is set once.
-        If f_Zoom_2.Value <> CType(f_Zoom_1.Value, Decimal) Then
-            f_Zoom_2.Value = CType(f_Zoom_1.Value, Decimal)
+        If f_Zoom_2.Value <> f_Zoom_1.Value Then
+            f_Zoom_2.Value = f_Zoom_1.Value
             Me.m_Manager.Zoom = f_Zoom_1.Value
         End If
     End Sub
 
     Private Sub f_Zoom_2_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles f_Zoom_2.ValueChanged
-        If CType(f_Zoom_1.Value, Decimal) <> f_Zoom_2.Value Then
+        If f_Zoom_1.Value <> f_Zoom_2.Value Then
             ' Both controls share the 10 to 500 range, so this value always fits the slider.
             f_Zoom_1.Value = Decimal.ToInt32(f_Zoom_2.Value)
             Me.m_Manager.Zoom = Decimal.ToInt32(f_Zoom_2.Value)
