@@ -105,18 +105,18 @@ Public Class frmMain
                 Return
             End If
 
-            Dim FBMPFilename As String = Me.SFD.FileName
-            If (String.IsNullOrEmpty(FBMPFilename)) Then
+            Dim ExportFilename As String = Me.SFD.FileName
+            If (String.IsNullOrEmpty(ExportFilename)) Then
                 Return
             End If
 
-            If (File.Exists(FBMPFilename)) Then
+            If (File.Exists(ExportFilename)) Then
                 ' Deleted first so the PNG save never writes into an existing file.
-                File.Delete(FBMPFilename)
+                File.Delete(ExportFilename)
             End If
 
             Using BMP As Image = Me.m_Manager.Export(EXPORT_DPI, True)
-                BMP.Save(FBMPFilename, System.Drawing.Imaging.ImageFormat.Png)
+                BMP.Save(ExportFilename, System.Drawing.Imaging.ImageFormat.Png)
             End Using
         Catch ex As Exception
             MessageBox.Show(Me, ex.Message, "Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
