@@ -88,9 +88,6 @@ namespace CSDesignerBox {
 				}
 
 				String path = this.SFD.FileName;
-				if (String.IsNullOrEmpty(path)) {
-					return;
-				}
 
 				if (File.Exists(path)) {
 					File.Delete(path);

@@ -106,9 +106,6 @@ Public Class frmMain
             End If
 
             Dim ExportFilename As String = Me.SFD.FileName
-            If (String.IsNullOrEmpty(ExportFilename)) Then
-                Return
-            End If
 
             If (File.Exists(ExportFilename)) Then
                 ' Deleted first so the PNG save never writes into an existing file.
