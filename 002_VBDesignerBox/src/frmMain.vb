@@ -135,7 +135,7 @@ Public Class frmMain
             Return
         End If
 
-        ' Dispose callers.
+        ' Dispose the selected layers.
         For Each L As DesignerBoxLayer In LayerArray
             L.Dispose()
         Next
@@ -143,7 +143,7 @@ Public Class frmMain
         ' Invalidate.
         Me.m_Manager.Invalidate(False)
 
-        ' Remove all callers.
+        ' Clear the selection.
         Me.m_Manager.SelectedLayers.Clear()
     End Sub
 
